@@ -407,7 +407,7 @@ Public Class FrmAllSee
         ' do nothing.
         If e.ColumnIndex = 1 Then
             ' Strings.Left returns the whole value when it is shorter than three characters.
-            tag = Microsoft.VisualBasic.Strings.Left(Me.DataGridView1.CurrentRow.Cells(1).Value, 3)
+            tag = Microsoft.VisualBasic.Strings.Left(Me.DataGridView1.CurrentRow.Cells(0).Value, 3)
             frm_PCS.indexState()
             frm_PCS.RadioButton3.Checked = True
             ' The text is set after indexState() and the radio button, just before codeQuery()
