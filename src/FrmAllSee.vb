@@ -1,8 +1,8 @@
 Public Class FrmAllSee
     Dim tagFont2 As Font = New Font("Consolas", 12, FontStyle.Regular)
     Private Sub FrmAllSee_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
-        ' Disposal runs here on Escape as well. Setting selItem.a to 0 matches neither the 1 nor
-        ' the 2 branch used throughout this form.
+        ' Escape only closes the dialog, so this runs when the form itself is disposed. Setting
+        ' selItem.a to 0 matches neither the 1 nor the 2 branch used throughout this form.
         selItem.a = 0
     End Sub
 
@@ -15,7 +15,7 @@ Public Class FrmAllSee
             Case Keys.F5
                 Button1_Click(0, EventArgs.Empty)
             Case Keys.Escape
-                Me.Dispose()
+                Me.Close()
         End Select
     End Sub
 

@@ -10,7 +10,7 @@ Public Class SelFrom
         If Rab2.Checked Then
             SelItem.a = 2
         End If
-        Me.Dispose()
+        Me.Close()
         ' Clears the grid's source and columns so nothing from an earlier showing remains.
         FrmAllSee.DataGridView1.DataSource = Nothing
         FrmAllSee.DataGridView1.Columns.Clear()
@@ -18,7 +18,7 @@ Public Class SelFrom
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub SelFrom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

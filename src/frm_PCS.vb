@@ -27,7 +27,6 @@ Public Class frm_PCS
     ''' End stops the whole process, so disposing this form quits the program.
     ''' </summary>
     Private Sub frm_PCS_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
-        Dispose(True)
         End
     End Sub
 

@@ -208,26 +208,51 @@ Public Class JobTests
     End Sub
 
     ''' <summary>
-    ''' SelFrom opens FrmAllSee as a dialog; a timer that ticks in its message loop acts as the user.
+    ''' Clicks the main window's 常見處置 as the user does. Each step runs on a timer tick in the
+    ''' modal loop of the dialog that is open then; the next step's timer starts before a step
+    ''' runs, because a step that opens a dialog returns only when that dialog closes.
     ''' </summary>
-    Private Shared Sub ChooseInCommonProcedures(ByVal hospital As Boolean, ByVal act As Action(Of FrmAllSee))
+    Private Shared Sub ClickCommonProcedures(ByVal main As frm_PCS, ParamArray steps As Action())
         Dim failure As Exception = Nothing
-        Dim user As New Timer With {.Interval = 200}
-        AddHandler user.Tick, Sub()
-                                  user.Stop()
-                                  Try
-                                      act(Forms.FrmAllSee)
-                                  Catch ex As Exception
-                                      failure = ex
-                                  End Try
-                                  If Forms.FrmAllSee.Visible Then Forms.FrmAllSee.Close()
-                              End Sub
-        Forms.SelFrom.Show()
-        Forms.SelFrom.Rab2.Checked = hospital
-        user.Start()
-        Forms.SelFrom.Button1.PerformClick()
-        user.Dispose()
+        Dim schedule As Action(Of Integer) = Nothing
+        schedule = Sub(i)
+                       If i = steps.Length Then Return
+                       Dim user As New Timer With {.Interval = 200}
+                       AddHandler user.Tick, Sub()
+                                                 user.Dispose()
+                                                 If failure IsNot Nothing Then Return
+                                                 schedule(i + 1)
+                                                 Try
+                                                     steps(i)()
+                                                 Catch ex As Exception
+                                                     failure = ex
+                                                     If Forms.FrmAllSee.Visible Then Forms.FrmAllSee.Close()
+                                                     If Forms.SelFrom.Visible Then Forms.SelFrom.Close()
+                                                 End Try
+                                             End Sub
+                       user.Start()
+                   End Sub
+        schedule(0)
+        main.Button1.PerformClick()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Chooses 門診 or 住院 in SelFrom and confirms.</summary>
+    Private Shared Function Confirm(ByVal hospital As Boolean) As Action
+        Return Sub()
+                   Assert.True(Forms.SelFrom.Visible)
+                   Forms.SelFrom.Rab2.Checked = hospital
+                   Forms.SelFrom.Rab1.Checked = Not hospital
+                   Forms.SelFrom.Button1.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>A search on the main window after the dialogs have gone; a disabled button does nothing.</summary>
+    Private Shared Sub AssertMainWindowSearches(ByVal main As frm_PCS, ByVal code As String, ByVal bodySystem As String)
+        main.RadioButton3.Checked = True
+        main.txtQuery.Text = code
+        main.btnQuery.PerformClick()
+        Assert.Equal(bodySystem, main.txtBodySystem.Text)
     End Sub
 
     <Fact>
@@ -236,37 +261,62 @@ Public Class JobTests
                    Dim main = Forms.frm_PCS
                    main.Show()
                    ' 住院, 外科: two sub-departments, then an item.
-                   ChooseInCommonProcedures(True, Sub(allSee)
-                                                      Ui.Raise(allSee.ComboBox1, "OnClick", EventArgs.Empty)
-                                                      allSee.ComboBox1.SelectedItem = "外科"
-                                                      Assert.True(allSee.ComboBox3.Visible)
-                                                      allSee.ComboBox3.SelectedItem = "心臟血管外科"
-                                                      Assert.Equal(4, allSee.ComboBox2.Items.Count)
-                                                      allSee.ComboBox2.SelectedItem = "36.11 Aortocoronary bypass of one coronary artery"
-                                                      Assert.Equal("搜尋完畢,共有：1 筆", allSee.ToolStripStatusLabel1.Text)
-                                                      allSee.DataGridView1.CurrentCell = allSee.DataGridView1.Rows(0).Cells(1)
-                                                      Ui.Raise(allSee.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
-                                                  End Sub)
+                   ClickCommonProcedures(main, Confirm(True), Sub()
+                                                                  Dim allSee = Forms.FrmAllSee
+                                                                  Assert.True(allSee.Visible)
+                                                                  Ui.Raise(allSee.ComboBox1, "OnClick", EventArgs.Empty)
+                                                                  allSee.ComboBox1.SelectedItem = "外科"
+                                                                  Assert.True(allSee.ComboBox3.Visible)
+                                                                  allSee.ComboBox3.SelectedItem = "心臟血管外科"
+                                                                  Assert.Equal(4, allSee.ComboBox2.Items.Count)
+                                                                  allSee.ComboBox2.SelectedItem = "36.11 Aortocoronary bypass of one coronary artery"
+                                                                  Assert.Equal("搜尋完畢,共有：1 筆", allSee.ToolStripStatusLabel1.Text)
+                                                                  allSee.DataGridView1.CurrentCell = allSee.DataGridView1.Rows(0).Cells(1)
+                                                                  Ui.Raise(allSee.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+                                                              End Sub)
                    Assert.Equal("021", main.txtQuery.Text)
                    Assert.Equal("1 Bypass", main.txtRootOperations.Text)
                    Assert.Equal(2, main.comBodyPart.Items.Count)
                    Assert.Equal(3, main.dgvPCS.Rows.Count)
+                   AssertMainWindowSearches(main, "0DT", "D Gastrointestinal System")
 
-                   ' 門診, 放射線科: one sub-department, so the items come at once; 搜尋 lists them all.
-                   ChooseInCommonProcedures(False, Sub(allSee)
-                                                       Ui.Raise(allSee.ComboBox1, "OnClick", EventArgs.Empty)
-                                                       allSee.ComboBox1.SelectedItem = "放射線科"
-                                                       Assert.False(allSee.ComboBox3.Visible)
-                                                       Assert.Equal(4, allSee.ComboBox2.Items.Count)
-                                                       allSee.Button1.PerformClick()
-                                                       Assert.Equal("搜尋完畢,共有：3 筆", allSee.ToolStripStatusLabel1.Text)
-                                                       Dim row = allSee.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(0).Value.ToString() = "BW03ZZZ")
-                                                       allSee.DataGridView1.CurrentCell = row.Cells(1)
-                                                       Ui.Raise(allSee.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(1, row.Index))
-                                                   End Sub)
+                   ' 門診, 放射線科: one sub-department, so the items come at once; F5 lists them all.
+                   ClickCommonProcedures(main, Confirm(False), Sub()
+                                                                   Dim allSee = Forms.FrmAllSee
+                                                                   Ui.Raise(allSee.ComboBox1, "OnClick", EventArgs.Empty)
+                                                                   allSee.ComboBox1.SelectedItem = "放射線科"
+                                                                   Assert.False(allSee.ComboBox3.Visible)
+                                                                   Assert.Equal(4, allSee.ComboBox2.Items.Count)
+                                                                   Ui.Raise(allSee, "OnKeyDown", New KeyEventArgs(Keys.F5))
+                                                                   Assert.Equal("搜尋完畢,共有：3 筆", allSee.ToolStripStatusLabel1.Text)
+                                                                   Dim row = allSee.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(0).Value.ToString() = "BW03ZZZ")
+                                                                   allSee.DataGridView1.CurrentCell = row.Cells(1)
+                                                                   Ui.Raise(allSee.DataGridView1, "OnCellClick", New DataGridViewCellEventArgs(1, row.Index))
+                                                               End Sub)
                    Assert.Equal("BW0", main.txtQuery.Text)
                    Assert.Equal("0 Plain Radiography", main.txtRootOperations.Text)
                    Assert.Equal(2, main.comBodyPart.Items.Count)
+                   AssertMainWindowSearches(main, "0FT", "F Hepatobiliary System and Pancreas")
+
+                   ' 門診, 小兒科 has no items; Escape closes the window and leaves the main window as it was.
+                   ClickCommonProcedures(main, Confirm(False), Sub()
+                                                                   Dim allSee = Forms.FrmAllSee
+                                                                   Ui.Raise(allSee.ComboBox1, "OnClick", EventArgs.Empty)
+                                                                   allSee.ComboBox1.SelectedItem = "小兒科"
+                                                                   Assert.Equal({"請選擇"}, Ui.Items(allSee.ComboBox2))
+                                                                   allSee.Button1.PerformClick()
+                                                                   Assert.Equal("搜尋無資料...", allSee.ToolStripStatusLabel1.Text)
+                                                                   Ui.Raise(allSee, "OnKeyDown", New KeyEventArgs(Keys.Escape))
+                                                                   Assert.False(allSee.Visible)
+                                                               End Sub)
+                   Assert.Equal("0FT", main.txtQuery.Text)
+                   AssertMainWindowSearches(main, "10D", "0 Pregnancy")
+
+                   ' 取消 in SelFrom opens nothing.
+                   ClickCommonProcedures(main, Sub() Forms.SelFrom.Button2.PerformClick())
+                   Assert.False(Forms.SelFrom.Visible)
+                   Assert.False(Forms.FrmAllSee.Visible)
+                   AssertMainWindowSearches(main, "0DT", "D Gastrointestinal System")
                End Sub)
     End Sub
 

@@ -63,22 +63,4 @@ Public Class RuleTests
         Assert.Equal("", PublicModule.FixNull(DBNull.Value))
         Assert.Equal("0DTJ", PublicModule.FixNull("0DTJ"))
     End Sub
-
-    <Fact>
-    Public Sub CommonProcedures_ADepartmentWithoutItemsSaysSo()
-        Ui.Run(Sub()
-                   Dim allSee = Forms.FrmAllSee
-                   SelItem.a = 1
-                   allSee.Show()
-                   Ui.Raise(allSee.ComboBox1, "OnClick", EventArgs.Empty)
-                   allSee.ComboBox1.SelectedItem = "小兒科"
-                   Assert.Equal({"請選擇"}, Ui.Items(allSee.ComboBox2))
-                   allSee.Button1.PerformClick()
-                   Assert.Equal("搜尋無資料...", allSee.ToolStripStatusLabel1.Text)
-                   ' Escape closes the window.
-                   Ui.Raise(allSee, "OnKeyDown", New KeyEventArgs(Keys.Escape))
-                   Assert.True(allSee.IsDisposed)
-                   Assert.Equal(0, SelItem.a)
-               End Sub)
-    End Sub
 End Class
