@@ -403,9 +403,9 @@ Public Class FrmAllSee
     Private Sub DataGridView1_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         Dim tag As String = ""
 
-        ' Column 1 is the content column built by CreateBatchViewHeader. Clicks on other columns
-        ' do nothing.
-        If e.ColumnIndex = 1 Then
+        ' Column 1 is the content column built by CreateBatchViewHeader. Clicks on other columns,
+        ' on the header and on the empty new row do nothing.
+        If e.ColumnIndex = 1 AndAlso e.RowIndex >= 0 AndAlso Not Me.DataGridView1.Rows(e.RowIndex).IsNewRow Then
             ' Strings.Left returns the whole value when it is shorter than three characters.
             tag = Microsoft.VisualBasic.Strings.Left(Me.DataGridView1.CurrentRow.Cells(0).Value, 3)
             frm_PCS.indexState()

@@ -13,13 +13,14 @@ Public Class PCS
         Dim adp As New OleDbDataAdapter(cmd)
         Try
             adp.Fill(dt)
-            adp.Dispose()
-            cmd.Dispose()
-            cnt.Close()
             Return dt
         Catch ex As Exception
             MsgBox(ex.ToString)
             Return dt
+        Finally
+            adp.Dispose()
+            cmd.Dispose()
+            cnt.Close()
         End Try
     End Function
 

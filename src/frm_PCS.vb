@@ -236,6 +236,8 @@ Public Class frm_PCS
                 End If
                 trvIndex.Focus()
         End Select
+        ' A path that expands nothing (empty or unknown text) would leave the flag for the next expansion.
+        AutoFlag = False
 
 
     End Sub
@@ -1842,7 +1844,7 @@ Public Class frm_PCS
     Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         Dim code As String = ""
         If RadioButton4.Checked Then
-            If e.ColumnIndex = 0 Then
+            If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 Then
                 ' Only the first three characters are kept, which is what codeQuery expects.
                 code = Strings.Left(DataGridView1.CurrentRow.Cells(0).Value, 3)
                 indexState()
