@@ -104,8 +104,7 @@ Public Class frm_PCS
     ''' here.
     ''' </summary>
     Private Sub txtQuery_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtQuery.KeyUp
-        ' "13" converts to 13, the Enter key code, so the search runs only on Enter.
-        If e.KeyCode = "13" Then
+        If e.KeyCode = Keys.Enter Then
             If RadioButton2.Checked = True Then
                 If txtQuery.Text = "" Then
                     MsgBox("請輸入要尋找的資料!")
@@ -130,7 +129,7 @@ Public Class frm_PCS
         End If
     End Sub
     Private Sub txtQueryAuto_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtQueryAuto.KeyUp
-        If e.KeyCode = "13" Then
+        If e.KeyCode = Keys.Enter Then
             ' AutoFrom "1" makes autoQuery rebuild the A to Z roots before searching.
             autoQuery(txtQueryAuto.Text.ToString, "1")
         End If
