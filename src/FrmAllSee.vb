@@ -2,8 +2,8 @@ Public Class FrmAllSee
     Dim tagFont2 As Font = New Font("Consolas", 12, FontStyle.Regular)
     Private Sub FrmAllSee_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         ' Escape only closes the dialog, so this runs when the form itself is disposed. Setting
-        ' selItem.a to 0 matches neither the 1 nor the 2 branch used throughout this form.
-        selItem.a = 0
+        ' SelItem.PatientType to 0 matches neither the 1 nor the 2 branch used throughout this form.
+        SelItem.PatientType = 0
     End Sub
 
     ''' <summary>
@@ -37,7 +37,7 @@ Public Class FrmAllSee
 
         Me.ToolStripStatusLabel1.Font = tagFont2
         Me.DataGridView1.Font = tagFont2
-        Call Clern1()
+        Call ClearGrid()
         Call CreateBatchViewHeader()
         ToolStripStatusLabel1.Text = ""
 
@@ -67,9 +67,9 @@ Public Class FrmAllSee
                     With column
                         .HeaderText = "內容"
                         ' Name and DataPropertyName must match the column SelSql selects: eng when
-                        ' selItem.a is 1, engdes when it is 2.
-                        If selItem.a = 1 Then .Name = "eng" : .DataPropertyName = "eng"
-                        If selItem.a = 2 Then .Name = "engdes" : .DataPropertyName = "engdes"
+                        ' SelItem.PatientType is 1, engdes when it is 2.
+                        If SelItem.PatientType = 1 Then .Name = "eng" : .DataPropertyName = "eng"
+                        If SelItem.PatientType = 2 Then .Name = "engdes" : .DataPropertyName = "engdes"
                         .SortMode = DataGridViewColumnSortMode.NotSortable '清除排序
                         .Width = 1000
                         .Visible = True
@@ -88,12 +88,12 @@ Public Class FrmAllSee
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Call Clern1()
+        Call ClearGrid()
         Call SelSql()
 
     End Sub
 
-    Private Sub Clern1()
+    Private Sub ClearGrid()
         ' The DataSource is released before the columns are rebuilt.
         Me.DataGridView1.DataSource = Nothing
         Call CreateBatchViewHeader()
@@ -107,42 +107,42 @@ Public Class FrmAllSee
     ''' not filtered.
     ''' </summary>
     Private Sub SelSql()
-        Dim tag As String = ""
+        Dim sql As String = ""
         Dim cntstd As OleDb.OleDbConnection = New OleDb.OleDbConnection(cntxt)
         Dim dbsettingstable As DataSet = New DataSet
         Dim cmdSel As OleDb.OleDbCommand = New OleDb.OleDbCommand("", cntstd)
 
-        If selItem.a = 1 Then tag = "select Code , eng  from CodesPcs_Outpatient  "
-        If selItem.a = 2 Then tag = "select Code , engdes  from CodesPcs_Hospital "
+        If SelItem.PatientType = 1 Then sql = "select Code , eng  from CodesPcs_Outpatient  "
+        If SelItem.PatientType = 2 Then sql = "select Code , engdes  from CodesPcs_Hospital "
         ' Where 1=1 lets each optional filter be appended with a leading And.
-        tag &= "Where 1=1 "
+        sql &= "Where 1=1 "
         If ComboBox1.Text <> "請選擇" Then
             ' OLE DB binds ? markers by position, not by name. Parameters must be added in marker
             ' order: Dept, Sub_Dept, then the item filter.
-            tag &= " And Dept = ?"
+            sql &= " And Dept = ?"
             cmdSel.Parameters.AddWithValue("@Dept", ComboBox1.Text)
         End If
         ' Sub_Dept is filtered only while ComboBox3 is visible, that is, when the department has
         ' two or more sub-departments.
         If ComboBox3.Text <> "請選擇" And ComboBox3.Visible = True Then
-            tag &= " And Sub_Dept = ? "
+            sql &= " And Sub_Dept = ? "
             cmdSel.Parameters.AddWithValue("@Sub_Dept", ComboBox3.Text)
         End If
         ' The item column must match the one ComboBox2_Click lists: eng for CodesPcs_Hospital,
         ' icd9 for CodesPcs_Outpatient.
-        If selItem.a = 2 Then
+        If SelItem.PatientType = 2 Then
             If ComboBox2.Text <> "請選擇" Then
-                tag &= " And eng = ?"
+                sql &= " And eng = ?"
                 cmdSel.Parameters.AddWithValue("@eng", ComboBox2.Text)
             End If
         Else
             If ComboBox2.Text <> "請選擇" Then
-                tag &= " And icd9 = ?"
+                sql &= " And icd9 = ?"
                 cmdSel.Parameters.AddWithValue("@icd9", ComboBox2.Text)
             End If
         End If
-        tag &= " Order By Code"
-        cmdSel.CommandText = tag
+        sql &= " Order By Code"
+        cmdSel.CommandText = sql
         Dim da1 As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(cmdSel)
         ' Fill opens and closes the connection itself.
         da1.Fill(dbsettingstable)
@@ -169,7 +169,7 @@ Public Class FrmAllSee
         ' The list is rebuilt on every click from the fixed names below. SelSql and the other
         ' lookups compare Dept with =, so these names must match the stored values exactly.
         ComboBox1.Items.Clear()
-        Dim tag As String = ""
+        Dim sql As String = ""
         Dim cmd As OleDb.OleDbCommand
         Dim cnt As OleDb.OleDbConnection
         Dim dr As OleDb.OleDbDataReader
@@ -178,15 +178,15 @@ Public Class FrmAllSee
         cnt = New OleDb.OleDbConnection(cntxt)
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cnt
-        If selItem.a = 1 Then tag = "select Distinct Dept from CodesPcs_Outpatient"
-        If selItem.a = 2 Then tag = "select Distinct Dept from CodesPcs_Hospital"
+        If SelItem.PatientType = 1 Then sql = "select Distinct Dept from CodesPcs_Outpatient"
+        If SelItem.PatientType = 2 Then sql = "select Distinct Dept from CodesPcs_Hospital"
 
         cnt.Open()
-        cmd.CommandText = tag
+        cmd.CommandText = sql
         dr = cmd.ExecuteReader
         ComboBox1.Items.Add("請選擇") '新增項目:  請選擇
 
-        If selItem.a = 1 Then
+        If SelItem.PatientType = 1 Then
             ComboBox1.Items.Add("內科")
             ComboBox1.Items.Add("外科")
             ComboBox1.Items.Add("婦產科")
@@ -213,7 +213,7 @@ Public Class FrmAllSee
         End If
 
         ' The hospital list adds 病理科, 放射診斷科 and 居家護理 to the outpatient names.
-        If selItem.a = 2 Then
+        If SelItem.PatientType = 2 Then
             ComboBox1.Items.Add("內科")
             ComboBox1.Items.Add("外科")
             ComboBox1.Items.Add("婦產科")
@@ -270,7 +270,7 @@ Public Class FrmAllSee
             ComboBox3.Visible = False
             ComboBox2.Visible = False
             Button1.Visible = False
-            Call Clern1()
+            Call ClearGrid()
         End If
     End Sub
 
@@ -281,7 +281,7 @@ Public Class FrmAllSee
     ''' </summary>
     Private Sub ComboBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.Click
         ComboBox2.Items.Clear()
-        Dim tag As String = ""
+        Dim sql As String = ""
         Dim cmd As OleDb.OleDbCommand
         Dim cnt As OleDb.OleDbConnection
         Dim dr As OleDb.OleDbDataReader
@@ -292,20 +292,20 @@ Public Class FrmAllSee
             cmd = New OleDb.OleDbCommand
             cmd.Connection = cnt
 
-            If selItem.a = 1 Then tag = "select Distinct icd9 from CodesPcs_Outpatient "
-            If selItem.a = 2 Then tag = "select Distinct eng from CodesPcs_Hospital "
-            tag &= " Where 1=1"
+            If SelItem.PatientType = 1 Then sql = "select Distinct icd9 from CodesPcs_Outpatient "
+            If SelItem.PatientType = 2 Then sql = "select Distinct eng from CodesPcs_Hospital "
+            sql &= " Where 1=1"
             If ComboBox1.Text <> "請選擇" Then
-                tag &= " And Dept = ? "
+                sql &= " And Dept = ? "
                 cmd.Parameters.AddWithValue("@Dept", ComboBox1.Text)
             End If
             If ComboBox3.Text <> "請選擇" And ComboBox3.Visible = True Then
-                tag &= " And Sub_Dept = ? "
+                sql &= " And Sub_Dept = ? "
                 cmd.Parameters.AddWithValue("@Sub_Dept", ComboBox3.Text)
             End If
             cnt.Open()
 
-            cmd.CommandText = tag
+            cmd.CommandText = sql
             dr = cmd.ExecuteReader
             ComboBox2.Items.Add("請選擇") '新增項目:  請選擇
 
@@ -328,7 +328,7 @@ Public Class FrmAllSee
             Call SelSql()
         Else
             ComboBox2.Items.Clear()
-            Call Clern1()
+            Call ClearGrid()
         End If
     End Sub
 
@@ -339,7 +339,7 @@ Public Class FrmAllSee
     ''' </summary>
     Private Sub ComboBox3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.Click
         ComboBox3.Items.Clear()
-        Dim tag As String = ""
+        Dim sql As String = ""
         Dim dg As DataGrid = New DataGrid
         Dim cmd As OleDb.OleDbCommand
         Dim cnt As OleDb.OleDbConnection
@@ -349,24 +349,24 @@ Public Class FrmAllSee
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cnt
 
-        If selItem.a = 1 Then
-            tag = "select Distinct Sub_Dept from CodesPcs_Outpatient Where 1=1"
+        If SelItem.PatientType = 1 Then
+            sql = "select Distinct Sub_Dept from CodesPcs_Outpatient Where 1=1"
             If ComboBox1.Text <> "請選擇" Then
-                tag &= " And Dept = ?"
+                sql &= " And Dept = ?"
                 cmd.Parameters.AddWithValue("@Dept", ComboBox1.Text)
             End If
         End If
-        If selItem.a = 2 Then
-            tag = "select Distinct Sub_Dept from CodesPcs_Hospital Where 1=1"
+        If SelItem.PatientType = 2 Then
+            sql = "select Distinct Sub_Dept from CodesPcs_Hospital Where 1=1"
             If ComboBox1.Text <> "請選擇" Then
-                tag &= " And Dept = ?"
+                sql &= " And Dept = ?"
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@Dept", ComboBox1.Text)
             End If
         End If
         cnt.Open()
 
-        cmd.CommandText = tag
+        cmd.CommandText = sql
         dr = cmd.ExecuteReader
         ComboBox3.Items.Add("請選擇") '新增項目:  請選擇
 
@@ -396,23 +396,23 @@ Public Class FrmAllSee
             Call ComboBox2_Click(0, EventArgs.Empty) '在第3行下拉
         Else
             ComboBox2.Text = "請選擇"
-            Clern1()
+            ClearGrid()
         End If
     End Sub
 
     Private Sub DataGridView1_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
-        Dim tag As String = ""
+        Dim code As String = ""
 
         ' Column 1 is the content column built by CreateBatchViewHeader. Clicks on other columns,
         ' on the header and on the empty new row do nothing.
         If e.ColumnIndex = 1 AndAlso e.RowIndex >= 0 AndAlso Not Me.DataGridView1.Rows(e.RowIndex).IsNewRow Then
             ' Strings.Left returns the whole value when it is shorter than three characters.
-            tag = Microsoft.VisualBasic.Strings.Left(Me.DataGridView1.CurrentRow.Cells(0).Value, 3)
+            code = Microsoft.VisualBasic.Strings.Left(Me.DataGridView1.CurrentRow.Cells(0).Value, 3)
             frm_PCS.indexState()
             frm_PCS.RadioButton3.Checked = True
             ' The text is set after indexState() and the radio button, just before codeQuery()
             ' runs with it.
-            frm_PCS.txtQuery.Text = tag
+            frm_PCS.txtQuery.Text = code
             frm_PCS.codeQuery()
             Me.Close()
         End If

@@ -90,7 +90,7 @@ Public Class PCS
     ''' match count, or "1" when nothing matched; 2 is that first row's T1; 3 and 4 are Category and
     ''' T0 of the last other row, else Nothing.
     ''' </summary>
-    Public Function DTselect2(ByVal dt As DataTable, ByVal Seltxt As String) As String()
+    Public Function DTselectByIndexName(ByVal dt As DataTable, ByVal Seltxt As String) As String()
         Dim sel(4) As String
         sel(0) = "FALSE"
         sel(1) = "1"
@@ -115,10 +115,10 @@ Public Class PCS
         Return sel
     End Function
     ''' <summary>
-    ''' Same three leading slots as DTselect2, matching on T0 and sorting by T2. If CheckCode
-    ''' accepts the match set, its array is returned instead.
+    ''' Same three leading slots as DTselectByIndexName, matching on T0 and sorting by T2. If
+    ''' CheckCode accepts the match set, its array is returned instead.
     ''' </summary>
-    Public Function DTselect3(ByVal dt As DataTable, ByVal Seltxt As String) As String()
+    Public Function DTselectByT0(ByVal dt As DataTable, ByVal Seltxt As String) As String()
         Dim sel(2) As String
         sel(0) = "FALSE"
         sel(1) = "1"

@@ -37,7 +37,7 @@ Module PublicModule
     ''' Collapses runs of spaces to single spaces. One Replace pass turns four spaces into two,
     ''' hence the loop.
     ''' </summary>
-    Public Function CountWords(ByVal strText As String) As String
+    Public Function CollapseSpaces(ByVal strText As String) As String
         While True
             If strText.IndexOf(Space(2)) < 0 Then Exit While
             strText = strText.Replace(Space(2), Space(1))

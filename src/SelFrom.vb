@@ -5,10 +5,10 @@ Public Class SelFrom
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If Rab1.Checked Then
-            SelItem.a = 1
+            SelItem.PatientType = 1
         End If
         If Rab2.Checked Then
-            SelItem.a = 2
+            SelItem.PatientType = 2
         End If
         Me.Close()
         ' Clears the grid's source and columns so nothing from an earlier showing remains.

@@ -2,5 +2,5 @@ Module SelItem
    ''' <summary>
    ''' 1 for 門診, 2 for 住院, set by SelFrom. It stays 0 until a choice is confirmed.
    ''' </summary>
-   Public a As Integer
+   Public PatientType As Integer
 End Module

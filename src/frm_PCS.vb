@@ -3,7 +3,7 @@ Public Class frm_PCS
 
     Dim PCS As New PCS
     ''' <summary>
-    ''' True while autoQuery is driving the tree: AfterSelect then runs AfterSelect12, and the next
+    ''' True while autoQuery is driving the tree: AfterSelect then runs AfterSelectAuto, and the next
     ''' BeforeExpand skips its reload. BeforeExpand resets it to False.
     ''' </summary>
     Dim AutoFlag As Boolean
@@ -201,7 +201,7 @@ Public Class frm_PCS
                     txtQueryAuto.SelectAll()
                     txtQueryAuto.Focus()
                 Else
-                    ' Selecting raises AfterSelect, which with AutoFlag True runs AfterSelect12
+                    ' Selecting raises AfterSelect, which with AutoFlag True runs AfterSelectAuto
                     ' and loads the letter's index names. Expand then hits BeforeExpand, which
                     ' skips its reload and clears the flag.
                     trvIndex.SelectedNode = trvIndex.Nodes(node)
@@ -556,9 +556,9 @@ Public Class frm_PCS
 
     Private Sub trvIndex_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvIndex.AfterSelect
         If AutoFlag = False Then
-            AfterSelect11()
+            AfterSelectBrowse()
         Else
-            AfterSelect12()
+            AfterSelectAuto()
         End If
     End Sub
     ''' <summary>
@@ -570,7 +570,7 @@ Public Class frm_PCS
         Dim i As Integer
         Dim queryTxt As String = ""
         Dim searchWords() As String
-        searchWords = CountWords(txtQuery.Text.ToString().Trim()).Split(" "c)
+        searchWords = CollapseSpaces(txtQuery.Text.ToString().Trim()).Split(" "c)
 
         If (txtQuery.Text.ToString.Trim <> "") Then
             For i = 0 To UBound(searchWords)
@@ -598,7 +598,7 @@ Public Class frm_PCS
         ' txtLv0 is read from txtQuery on every expansion, so the keyword filter always uses the
         ' current box text, not the text of the search that built the tree.
         txtLv0 = txtQuery.Text.ToString().Trim()
-        ' While AutoFlag is True the node was just filled by AfterSelect12, so this expansion
+        ' While AutoFlag is True the node was just filled by AfterSelectAuto, so this expansion
         ' skips its own reload.
         If AutoFlag = False Then
             Dim sql As String = ""
@@ -634,7 +634,7 @@ Public Class frm_PCS
                     Dim keywd As String = ""
 
                     Dim keywc() As String
-                    keywc = CountWords(txtQuery.Text.ToString().Trim).Split(" "c)
+                    keywc = CollapseSpaces(txtQuery.Text.ToString().Trim).Split(" "c)
 
                     For ILv = 0 To UBound(keywc)
                         If UBound(keywc) = 0 Then
@@ -684,7 +684,7 @@ Public Class frm_PCS
 
 
                     For Fstrow = 0 To FstRows - 1
-                        retDTArray = PCS.DTselect2(DT, FstDT.Rows(Fstrow)(0).ToString)
+                        retDTArray = PCS.DTselectByIndexName(DT, FstDT.Rows(Fstrow)(0).ToString)
 
                         If retDTArray(0) = "FALSE" Then
                             ' A name with a single row and nothing in elements 2 to 4 has no
@@ -698,7 +698,7 @@ Public Class frm_PCS
 
                             If CInt(retDTArray(1)) = 1 Then
                                 ' A single match is a red leaf showing the name and its code.
-                                ' ImageKey "N" tells later expansions and AfterSelect11 that Name
+                                ' ImageKey "N" tells later expansions and AfterSelectBrowse that Name
                                 ' holds a code.
                                 e.Node.Nodes.Add(retDTArray(2), FstDT.Rows(Fstrow)(0).ToString + " " + retDTArray(2), "N", "")
                                 e.Node.LastNode.ForeColor = Color.Red
@@ -985,20 +985,20 @@ Public Class frm_PCS
                         Dim DT As DataTable = PCS.GetData(sql)
                         Dim FstDT As DataTable = PCS.SelectDistinct(DT, "T0")
                         Dim FstRows, Fstrow As Int32
-                        Dim i As String
+                        Dim lastT0 As String
 
                         Dim retDTArray() As String
 
                         FstRows = FstDT.Rows.Count
                         If FstRows > 0 Then
-                            i = ""
+                            lastT0 = ""
                             For Fstrow = 0 To FstRows - 1
                                 ' "++++++" is what T0 becomes when the category is blank and all
                                 ' seven Other fields are empty. Access & joins Null as empty, so
                                 ' seven empty fields leave just the six '+' separators, and such
                                 ' rows add no node.
                                 If FstDT.Rows(Fstrow)("T0").ToString <> "++++++" Then
-                                    retDTArray = PCS.DTselect3(DT, FstDT.Rows(Fstrow)("T0").ToString)
+                                    retDTArray = PCS.DTselectByT0(DT, FstDT.Rows(Fstrow)("T0").ToString)
                                     If retDTArray(0) = "FALSE" Then
 
 
@@ -1006,9 +1006,9 @@ Public Class frm_PCS
 
 
                                         ' A row is skipped when its T0 without '+' equals the
-                                        ' previous row's T0, a space and this row's T1. i carries
-                                        ' the previous T0 and is empty for the first row.
-                                        If i + " " + fdr(0)("T1").ToString <> fdr(0)("T0").ToString.Replace("+", "") Then
+                                        ' previous row's T0, a space and this row's T1. lastT0
+                                        ' carries the previous T0 and is empty for the first row.
+                                        If lastT0 + " " + fdr(0)("T1").ToString <> fdr(0)("T0").ToString.Replace("+", "") Then
 
                                             Dim msg As String = fdr(0)("T0").ToString
                                             Dim msgLines() As String
@@ -1034,14 +1034,14 @@ Public Class frm_PCS
                                                         ' A segment holding '|' is a cross-reference. The
                                                         ' text after the first '|' goes into
                                                         ' SelectedImageKey, and the node gets ImageKey "N"
-                                                        ' and a blue underline. AfterSelect11 later searches
-                                                        ' for that text, while other lines get the marker
-                                                        ' key it ignores.
-                                                        Dim IsKeyLvl As String = SplitJump(msgLines(j).Trim)
-                                                        If IsKeyLvl = "" Then
+                                                        ' and a blue underline. AfterSelectBrowse later
+                                                        ' searches for that text, while other lines get the
+                                                        ' marker key it ignores.
+                                                        Dim jumpTxt As String = SplitJump(msgLines(j).Trim)
+                                                        If jumpTxt = "" Then
                                                             e.Node.Nodes.Add(fdr(0)("T1").ToString, msgLines(j).Trim.Replace("|", ""), fdr(0)("T2").ToString, "沒有關鍵字")
                                                         Else
-                                                            e.Node.Nodes.Add(fdr(0)("T1").ToString, msgLines(j).Trim.Replace("|", ""), "N", IsKeyLvl)
+                                                            e.Node.Nodes.Add(fdr(0)("T1").ToString, msgLines(j).Trim.Replace("|", ""), "N", jumpTxt)
                                                             e.Node.LastNode.ForeColor = Color.Blue
                                                             e.Node.LastNode.NodeFont = New Font("Consolas", 12, FontStyle.Underline)
 
@@ -1057,7 +1057,7 @@ Public Class frm_PCS
                                         End If
 
 
-                                        i = fdr(0)("T0").ToString
+                                        lastT0 = fdr(0)("T0").ToString
 
                                     ElseIf retDTArray(0) = "TRUE" Then
 
@@ -1656,7 +1656,7 @@ Public Class frm_PCS
     ''' clear the fields, while "N" nodes carry either a code in Name or a jump text in
     ''' SelectedImageKey.
     ''' </summary>
-    Private Sub AfterSelect11()
+    Private Sub AfterSelectBrowse()
         Dim sql As String
         Dim cn As OleDbConnection
         Dim cm As OleDbCommand
@@ -1730,7 +1730,7 @@ Public Class frm_PCS
     ''' Selection handler while autoQuery drives the tree. A letter node gets its index names as in
     ''' BeforeExpand level 0 but without a keyword filter.
     ''' </summary>
-    Private Sub AfterSelect12()
+    Private Sub AfterSelectAuto()
 
         Clear_TextBox()
 
@@ -1773,7 +1773,7 @@ Public Class frm_PCS
 
 
                 For Fstrow = 0 To FstRows - 1
-                    retDTArray = PCS.DTselect2(DT, FstDT.Rows(Fstrow)(0).ToString)
+                    retDTArray = PCS.DTselectByIndexName(DT, FstDT.Rows(Fstrow)(0).ToString)
 
                     If retDTArray(0) = "FALSE" Then
                         If CInt(retDTArray(1)) = 1 And retDTArray(2) = "" And retDTArray(3) = "" And retDTArray(4) = "" Then

@@ -25,19 +25,19 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub DTselect2_TellsAMainTermWithItsOwnCodeFromOneWithSubterms()
+    Public Sub DTselectByIndexName_TellsAMainTermWithItsOwnCodeFromOneWithSubterms()
         Dim dt = Table("index_name,Category,T0,T1", {"Colonoscopy", "", "", "0DJD8ZZ"}, {"Excision", "Appendix", "Appendix 0DBJ", "0DBJ"}, {"Excision", "Stomach", "Stomach", ""})
-        Assert.Equal({"TRUE", "1", "0DJD8ZZ", Nothing, Nothing}, New PCS().DTselect2(dt, "Colonoscopy"))
-        Assert.Equal({"FALSE", "2", "", "Stomach", "Stomach"}, New PCS().DTselect2(dt, "Excision"))
-        Assert.Equal({"FALSE", "1", "", Nothing, Nothing}, New PCS().DTselect2(dt, "Bypass"))
+        Assert.Equal({"TRUE", "1", "0DJD8ZZ", Nothing, Nothing}, New PCS().DTselectByIndexName(dt, "Colonoscopy"))
+        Assert.Equal({"FALSE", "2", "", "Stomach", "Stomach"}, New PCS().DTselectByIndexName(dt, "Excision"))
+        Assert.Equal({"FALSE", "1", "", Nothing, Nothing}, New PCS().DTselectByIndexName(dt, "Bypass"))
     End Sub
 
     <Fact>
-    Public Sub DTselect3_GivesTheCodeTheDeeperLevelOrTheSiblingPairs()
+    Public Sub DTselectByT0_GivesTheCodeTheDeeperLevelOrTheSiblingPairs()
         Dim dt = Table("T0,T1,T2", {"Stomach", "", "Pylorus"}, {"Stomach", "0DB6", ""}, {"Artery", "", "Coronary"}, {"Vein", "3023", ""}, {"Vein", "3024", ""})
-        Assert.Equal({"TRUE", "2", "0DB6"}, New PCS().DTselect3(dt, "Stomach"))
-        Assert.Equal({"FALSE", "1", ""}, New PCS().DTselect3(dt, "Artery"))
-        Assert.Equal({"OTHER", "Vein", "3023", "Vein", "3024"}, New PCS().DTselect3(dt, "Vein"))
+        Assert.Equal({"TRUE", "2", "0DB6"}, New PCS().DTselectByT0(dt, "Stomach"))
+        Assert.Equal({"FALSE", "1", ""}, New PCS().DTselectByT0(dt, "Artery"))
+        Assert.Equal({"OTHER", "Vein", "3023", "Vein", "3024"}, New PCS().DTselectByT0(dt, "Vein"))
     End Sub
 
     <Fact>
@@ -58,8 +58,8 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub CountWordsAndFixNull_CleanTheTextTheSearchesUse()
-        Assert.Equal("coronary one artery", PublicModule.CountWords("coronary     one  artery"))
+    Public Sub CollapseSpacesAndFixNull_CleanTheTextTheSearchesUse()
+        Assert.Equal("coronary one artery", PublicModule.CollapseSpaces("coronary     one  artery"))
         Assert.Equal("", PublicModule.FixNull(DBNull.Value))
         Assert.Equal("0DTJ", PublicModule.FixNull("0DTJ"))
     End Sub
