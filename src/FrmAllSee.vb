@@ -54,7 +54,7 @@ Public Class FrmAllSee
         ' Each column is inserted at index 0 while i counts down 2, 1, 0. The final order is Code
         ' (0), the content column (1), then a hidden empty column (2). DataGridView1_CellClick
         ' relies on the content column being at index 1.
-        Dim column As DataGridViewColumn = New DataGridViewColumn
+        Dim column As DataGridViewColumn
         Dim i As Integer = 2
         DataGridView1.Columns.Clear()
 
@@ -175,7 +175,6 @@ Public Class FrmAllSee
         Dim dr As OleDb.OleDbDataReader
 
         cnt = New OleDb.OleDbConnection(cntxt)
-        cnt = New OleDb.OleDbConnection(cntxt)
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cnt
         If SelItem.PatientType = 1 Then sql = "select Distinct Dept from CodesPcs_Outpatient"
@@ -288,7 +287,6 @@ Public Class FrmAllSee
 
         If ComboBox1.Text <> "請選擇" Then '選擇科別
             cnt = New OleDb.OleDbConnection(cntxt)
-            cnt = New OleDb.OleDbConnection(cntxt)
             cmd = New OleDb.OleDbCommand
             cmd.Connection = cnt
 
@@ -340,11 +338,9 @@ Public Class FrmAllSee
     Private Sub ComboBox3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.Click
         ComboBox3.Items.Clear()
         Dim sql As String = ""
-        Dim dg As DataGrid = New DataGrid
         Dim cmd As OleDb.OleDbCommand
         Dim cnt As OleDb.OleDbConnection
         Dim dr As OleDb.OleDbDataReader
-        cnt = New OleDb.OleDbConnection(cntxt)
         cnt = New OleDb.OleDbConnection(cntxt)
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cnt

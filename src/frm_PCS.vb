@@ -9,12 +9,12 @@ Public Class frm_PCS
     Dim AutoFlag As Boolean
     Dim queryType As Boolean
     '索引關鍵字詞,阻斷外層查詢連接到下一層時的關鍵字
-    Dim txtLv0, txtLv1, txtLv2, txtLv3, txtLv4 As String
+    Dim txtLv0 As String
     ''' <summary>
     ''' Quote-escaped labels of the ancestor nodes, used as exact filters on index_name, category,
     ''' category2 and category3.
     ''' </summary>
-    Dim txtLv00, txtLv11, txtLv22, txtLv33, txtLv44 As String
+    Dim txtLv11, txtLv22, txtLv33, txtLv44 As String
 
     Dim tagFont As Font = New Font("Arial", 12, FontStyle.Regular)
     Dim tagFont2 As Font = New Font("Consolas", 12, FontStyle.Regular)
@@ -721,7 +721,6 @@ Public Class frm_PCS
                         e.Node.Nodes.Clear()
 
                         '設定上層值,防止重新查詢時查詢到下一層object
-                        Dim condVal As String = ""
 
                         Select Case e.Node.Level - 1
                             Case 0
@@ -980,7 +979,6 @@ Public Class frm_PCS
 
                         End Select
 
-                        Dim condn As String = ""
 
                         Dim DT As DataTable = PCS.GetData(sql)
                         Dim FstDT As DataTable = PCS.SelectDistinct(DT, "T0")
@@ -1445,7 +1443,7 @@ Public Class frm_PCS
     ''' back.
     ''' </summary>
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
-        Dim node As Integer = 65
+        Dim node As Integer
         indexState()
         If RadioButton1.Checked = True Then
             txtQueryAuto.Visible = True
@@ -1815,7 +1813,6 @@ Public Class frm_PCS
     End Sub
 
     Private Sub Clear_Txt_Click(sender As Object, e As EventArgs) Handles Clear_Txt.Click
-        Const auto As Boolean = True
         Select Case True
 
             Case RadioButton1.Checked
@@ -1827,7 +1824,7 @@ Public Class frm_PCS
                 ' This clears the result grid only in keyword mode.
                 Select Case RadioButton4.Checked
 
-                    Case auto
+                    Case True
                         DataGridView1.DataSource = Nothing
 
                 End Select
