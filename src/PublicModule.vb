@@ -4,7 +4,7 @@ Module PublicModule
     ''' The database file must sit next to the executable. This string is built once, when the
     ''' module first loads.
     ''' </summary>
-    Public cntxt As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Application.StartupPath.ToString + "\ICD10_PCS.mdb;User Id=admin;Password=;"
+    Public cntxt As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Application.StartupPath + "\ICD10_PCS.mdb;User Id=admin;Password=;"
     Public Function FixNull(ByVal dbvalue As Object) As String
         If dbvalue Is System.DBNull.Value Then
             Return ""

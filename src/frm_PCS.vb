@@ -131,13 +131,13 @@ Public Class frm_PCS
     Private Sub txtQueryAuto_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtQueryAuto.KeyUp
         If e.KeyCode = Keys.Enter Then
             ' AutoFrom "1" makes autoQuery rebuild the A to Z roots before searching.
-            autoQuery(txtQueryAuto.Text.ToString, "1")
+            autoQuery(txtQueryAuto.Text, "1")
         End If
     End Sub
     Private Sub btnQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQuery.Click
         Me.Cursor = Cursors.WaitCursor
         If RadioButton1.Checked = True Then
-            autoQuery(txtQueryAuto.Text.ToString, "1")
+            autoQuery(txtQueryAuto.Text, "1")
         ElseIf RadioButton2.Checked = True Then
             If txtQuery.Text = "" Then
                 MsgBox("請輸入要尋找的資料!")
@@ -209,7 +209,7 @@ Public Class frm_PCS
                 End If
                 trvIndex.Focus()
             Case Else
-                node = trvIndex.Nodes.IndexOfKey(nodeTxt.ToString.Substring(0, 1))
+                node = trvIndex.Nodes.IndexOfKey(nodeTxt.Substring(0, 1))
                 If node = -1 Then
                     MsgBox("搜尋不到所輸入資料!")
                     txtQueryAuto.SelectAll()
@@ -220,9 +220,9 @@ Public Class frm_PCS
                     trvIndex.SelectedNode = trvIndex.Nodes(node)
                     ' An exact key match wins; otherwise the first child whose text starts with
                     ' the typed text is used.
-                    node1 = trvIndex.Nodes(node).Nodes.IndexOfKey(nodeTxt.ToString)
+                    node1 = trvIndex.Nodes(node).Nodes.IndexOfKey(nodeTxt)
                     If node1 = -1 Then
-                        node1 = FirstWordLike(node, nodeTxt.ToString)
+                        node1 = FirstWordLike(node, nodeTxt)
                     End If
                     If node1 = -1 Then
                         MsgBox("搜尋不到所輸入資料!")
@@ -304,7 +304,7 @@ Public Class frm_PCS
 
         ' Rows match when keyquery contains the whole trimmed text or, through SearchTxt, every
         ' word of it. Doubling single quotes keeps the text inside the SQL literal.
-        sql = sql + "from  indexpcs  where keyquery like  '%" + Replace(txtQuery.Text.ToString(), "'", "''").Trim + "%' " + SearchTxt()
+        sql = sql + "from  indexpcs  where keyquery like  '%" + Replace(txtQuery.Text, "'", "''").Trim + "%' " + SearchTxt()
 
         DT = PCS.GetData(sql)
 
@@ -346,12 +346,12 @@ Public Class frm_PCS
             Me.Cursor = Cursors.WaitCursor
             For kwdo = 0 To kwds.Length - 1
                 If kwdo = 0 Then
-                    If kwds(kwdo).Replace(" ", "").ToString <> "" And kwds(kwdo).Replace(" ", "").ToString <> "*" Then
-                        strSql = strSql & " and longdes like '%" & kwds(kwdo).ToString.Replace("'", "''") & "%'"
+                    If kwds(kwdo).Replace(" ", "") <> "" And kwds(kwdo).Replace(" ", "") <> "*" Then
+                        strSql = strSql & " and longdes like '%" & kwds(kwdo).Replace("'", "''") & "%'"
                     End If
                 Else
-                    If kwds(kwdo).Replace(" ", "").ToString <> "" And kwds(kwdo).Replace(" ", "").ToString <> "*" Then
-                        strSql = strSql & " and longdes like '%" & kwds(kwdo).ToString.Replace("'", "''") & "%'"
+                    If kwds(kwdo).Replace(" ", "") <> "" And kwds(kwdo).Replace(" ", "") <> "*" Then
+                        strSql = strSql & " and longdes like '%" & kwds(kwdo).Replace("'", "''") & "%'"
                     End If
 
                 End If
@@ -399,7 +399,7 @@ Public Class frm_PCS
         cm.Connection = cn
         Dim dr As OleDbDataReader
 
-        sql = "select [section],bodysystem,operation from codespcs where code like  '" + Replace(txtQuery.Text.ToString(), "'", "''") + "%'"
+        sql = "select [section],bodysystem,operation from codespcs where code like  '" + Replace(txtQuery.Text, "'", "''") + "%'"
 
         cn.Open()
         cm.CommandText = sql
@@ -418,7 +418,7 @@ Public Class frm_PCS
         dr.Close()
         comBodyPart.Items.Clear()
         ' This runs even when nothing matched; the list then stays empty and no table is loaded.
-        sql = "select distinct bodypart as [Body Parts] from codespcs where code like  '" + Replace(txtQuery.Text.ToString(), "'", "''") + "%'"
+        sql = "select distinct bodypart as [Body Parts] from codespcs where code like  '" + Replace(txtQuery.Text, "'", "''") + "%'"
         cm.CommandText = sql
         dr = cm.ExecuteReader()
         Do While dr.Read()
@@ -468,7 +468,7 @@ Public Class frm_PCS
             End If
             dr.Close()
             comBS.Items.Clear()
-            sql = "select distinct bodysystem from codespcs where code like  '" + Replace(ComboBox1.SelectedValue, "'", "''") + "%' and [section] = '" + Replace(txtSection.Text.ToString(), "'", "''") + "'"
+            sql = "select distinct bodysystem from codespcs where code like  '" + Replace(ComboBox1.SelectedValue, "'", "''") + "%' and [section] = '" + Replace(txtSection.Text, "'", "''") + "'"
             cm.CommandText = sql
             dr = cm.ExecuteReader()
             Do While dr.Read()
@@ -570,9 +570,9 @@ Public Class frm_PCS
         Dim i As Integer
         Dim queryTxt As String = ""
         Dim searchWords() As String
-        searchWords = CollapseSpaces(txtQuery.Text.ToString().Trim()).Split(" "c)
+        searchWords = CollapseSpaces(txtQuery.Text.Trim()).Split(" "c)
 
-        If (txtQuery.Text.ToString.Trim <> "") Then
+        If (txtQuery.Text.Trim <> "") Then
             For i = 0 To UBound(searchWords)
                 If UBound(searchWords) = 0 Then
                     queryTxt = " or ( keyquery like '%" + Replace(searchWords(i), "'", "''").Trim() + "%') "
@@ -597,7 +597,7 @@ Public Class frm_PCS
         Dim ILv As Integer
         ' txtLv0 is read from txtQuery on every expansion, so the keyword filter always uses the
         ' current box text, not the text of the search that built the tree.
-        txtLv0 = txtQuery.Text.ToString().Trim()
+        txtLv0 = txtQuery.Text.Trim()
         ' While AutoFlag is True the node was just filled by AfterSelectAuto, so this expansion
         ' skips its own reload.
         If AutoFlag = False Then
@@ -626,7 +626,7 @@ Public Class frm_PCS
                 sql = sql + "trim(code3 & code4 & code5 & code6 & code7)) "
                 sql = sql + "as T1 ,"
                 sql = sql + "IIF(trim(category2)<>'','Y','N') as T2 ,color as T3 "
-                sql = sql + "from indexpcs where index_name like '" + Replace(e.Node.Text.ToString(), "'", "''") + "%'"
+                sql = sql + "from indexpcs where index_name like '" + Replace(e.Node.Text, "'", "''") + "%'"
 
                 ' Index-keyword mode replaces the query with one limited to rows matching the
                 ' whole phrase or every word, the same shape SearchTxt builds.
@@ -634,7 +634,7 @@ Public Class frm_PCS
                     Dim keywd As String = ""
 
                     Dim keywc() As String
-                    keywc = CollapseSpaces(txtQuery.Text.ToString().Trim).Split(" "c)
+                    keywc = CollapseSpaces(txtQuery.Text.Trim).Split(" "c)
 
                     For ILv = 0 To UBound(keywc)
                         If UBound(keywc) = 0 Then
@@ -668,7 +668,7 @@ Public Class frm_PCS
                     sql = sql + "trim(code3 & code4 & code5 & code6 & code7)) "
                     sql = sql + "as T1 ,"
                     sql = sql + "IIF(trim(category2)<>'','Y','N') as T2 ,color as T3 "
-                    sql = sql + "from indexpcs where index_name like '" + Replace(e.Node.Text.ToString(), "'", "''") + "%' and (keyquery like  '%" + Replace(txtLv0, "'", "''") + "%' " + keywd + ")"
+                    sql = sql + "from indexpcs where index_name like '" + Replace(e.Node.Text, "'", "''") + "%' and (keyquery like  '%" + Replace(txtLv0, "'", "''") + "%' " + keywd + ")"
                 End If
 
 
@@ -729,9 +729,9 @@ Public Class frm_PCS
                                 ' match exactly. Example: Text "Label XYZ" with Name "XYZ" gives
                                 ' "Label".
                                 If e.Node.ImageKey = "N" Then
-                                    txtLv11 = e.Node.Text.ToString.Replace(e.Node.Name, "").Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Text.Replace(e.Node.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv11 = e.Node.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Text.Trim.Replace("'", "''")
                                 End If
 
 
@@ -781,15 +781,15 @@ Public Class frm_PCS
 
 
                                 If e.Node.Parent.ImageKey = "N" Then
-                                    txtLv11 = e.Node.Parent.Text.ToString.Replace(e.Node.Parent.Name, "").Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Parent.Text.Replace(e.Node.Parent.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv11 = e.Node.Parent.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Parent.Text.Trim.Replace("'", "''")
                                 End If
 
                                 If e.Node.ImageKey = "N" Then
-                                    txtLv22 = e.Node.Text.ToString.Replace(e.Node.Name, "").Trim.Replace("'", "''")
+                                    txtLv22 = e.Node.Text.Replace(e.Node.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv22 = e.Node.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv22 = e.Node.Text.Trim.Replace("'", "''")
                                 End If
                                 sql = "select distinct  IIF(trim(category2)='' or trim(category2) is null, "
                                 sql = sql + "  trim(Other1) & '+' & " + _
@@ -845,21 +845,21 @@ Public Class frm_PCS
                             Case 2
 
                                 If e.Node.Parent.Parent.ImageKey = "N" Then
-                                    txtLv11 = e.Node.Parent.Parent.Text.ToString.Replace(e.Node.Parent.Parent.Name, "").Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Parent.Parent.Text.Replace(e.Node.Parent.Parent.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv11 = e.Node.Parent.Parent.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Parent.Parent.Text.Trim.Replace("'", "''")
                                 End If
 
                                 If e.Node.Parent.ImageKey = "N" Then
-                                    txtLv22 = e.Node.Parent.Text.ToString.Replace(e.Node.Parent.Name, "").Trim.Replace("'", "''")
+                                    txtLv22 = e.Node.Parent.Text.Replace(e.Node.Parent.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv22 = e.Node.Parent.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv22 = e.Node.Parent.Text.Trim.Replace("'", "''")
                                 End If
 
                                 If e.Node.ImageKey = "N" Then
-                                    txtLv33 = e.Node.Text.ToString.Replace(e.Node.Name, "").Trim.Replace("'", "''")
+                                    txtLv33 = e.Node.Text.Replace(e.Node.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv33 = e.Node.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv33 = e.Node.Text.Trim.Replace("'", "''")
                                 End If
 
 
@@ -915,26 +915,26 @@ Public Class frm_PCS
                             Case 3
 
                                 If e.Node.Parent.Parent.Parent.ImageKey = "N" Then
-                                    txtLv11 = e.Node.Parent.Parent.Parent.Text.ToString.Replace(e.Node.Parent.Parent.Parent.Name, "").Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Parent.Parent.Parent.Text.Replace(e.Node.Parent.Parent.Parent.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv11 = e.Node.Parent.Parent.Parent.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv11 = e.Node.Parent.Parent.Parent.Text.Trim.Replace("'", "''")
                                 End If
 
 
                                 If e.Node.Parent.Parent.ImageKey = "N" Then
-                                    txtLv22 = e.Node.Parent.Parent.Text.ToString.Replace(e.Node.Parent.Parent.Name, "").Trim.Replace("'", "''")
+                                    txtLv22 = e.Node.Parent.Parent.Text.Replace(e.Node.Parent.Parent.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv22 = e.Node.Parent.Parent.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv22 = e.Node.Parent.Parent.Text.Trim.Replace("'", "''")
                                 End If
                                 If e.Node.Parent.ImageKey = "N" Then
-                                    txtLv33 = e.Node.Parent.Text.ToString.Replace(e.Node.Parent.Name, "").Trim.Replace("'", "''")
+                                    txtLv33 = e.Node.Parent.Text.Replace(e.Node.Parent.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv33 = e.Node.Parent.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv33 = e.Node.Parent.Text.Trim.Replace("'", "''")
                                 End If
                                 If e.Node.ImageKey = "N" Then
-                                    txtLv44 = e.Node.Text.ToString.Replace(e.Node.Name, "").Trim.Replace("'", "''")
+                                    txtLv44 = e.Node.Text.Replace(e.Node.Name, "").Trim.Replace("'", "''")
                                 Else
-                                    txtLv44 = e.Node.Text.ToString.Trim.Replace("'", "''")
+                                    txtLv44 = e.Node.Text.Trim.Replace("'", "''")
                                 End If
 
 
@@ -1197,7 +1197,7 @@ Public Class frm_PCS
         Dim dr As OleDbDataReader
         cn.Open()
         comRO.Items.Clear()
-        sql = "select distinct operation from codespcs where [Section] like  '" + Replace(txtSection.Text.ToString(), "'", "''") + "%' and bodysystem ='" + comBS.SelectedItem.ToString().Replace("'", "''") + "'"
+        sql = "select distinct operation from codespcs where [Section] like  '" + Replace(txtSection.Text, "'", "''") + "%' and bodysystem ='" + comBS.SelectedItem.ToString().Replace("'", "''") + "'"
         cm.CommandText = sql
         dr = cm.ExecuteReader()
         Do While dr.Read()
@@ -1264,7 +1264,7 @@ Public Class frm_PCS
         Dim dr As OleDbDataReader
         cn.Open()
         comBodyPart.Items.Clear()
-        sql = "select distinct bodypart as [Body Parts] from codespcs where code like  '" + Replace(txtQuery.Text.ToString(), "'", "''") + "%' and bodysystem ='" + comBS.SelectedItem.ToString().Replace("'", "''") + "' and operation = '" + comRO.SelectedItem.ToString().Replace("'", "''") + "'"
+        sql = "select distinct bodypart as [Body Parts] from codespcs where code like  '" + Replace(txtQuery.Text, "'", "''") + "%' and bodysystem ='" + comBS.SelectedItem.ToString().Replace("'", "''") + "' and operation = '" + comRO.SelectedItem.ToString().Replace("'", "''") + "'"
         cm.CommandText = sql
         dr = cm.ExecuteReader()
         Do While dr.Read()
@@ -1290,11 +1290,11 @@ Public Class frm_PCS
         Dim sql As String
 
         If RadioButton3.Checked = True Then
-            sql = "select Approach,Device ,Qualifer as Qualifier,code,longdes,chtdes1 from codespcs where code like  '" + Replace(txtQuery.Text.ToString(), "'", "''") + "%' and bodypart='" + comBodyPart.SelectedItem.ToString.Replace("'", "''") + "'"
+            sql = "select Approach,Device ,Qualifer as Qualifier,code,longdes,chtdes1 from codespcs where code like  '" + Replace(txtQuery.Text, "'", "''") + "%' and bodypart='" + comBodyPart.SelectedItem.ToString.Replace("'", "''") + "'"
         ElseIf RadioButton5.Checked = True Then
-            sql = "select Approach,Device ,Qualifer as Qualifier,code,longdes,chtdes1 from codespcs where code like  '" + Replace(txtQuery.Text.ToString(), "'", "''") + "%' and [section] = '" + txtSection.Text.Replace("'", "''") + "' and bodysystem = '" + comBS.SelectedItem.ToString.Replace("'", "''") + "' and operation = '" + comRO.SelectedItem.ToString.Replace("'", "''") + "' and bodypart='" + comBodyPart.SelectedItem.ToString.Replace("'", "''") + "'"
+            sql = "select Approach,Device ,Qualifer as Qualifier,code,longdes,chtdes1 from codespcs where code like  '" + Replace(txtQuery.Text, "'", "''") + "%' and [section] = '" + txtSection.Text.Replace("'", "''") + "' and bodysystem = '" + comBS.SelectedItem.ToString.Replace("'", "''") + "' and operation = '" + comRO.SelectedItem.ToString.Replace("'", "''") + "' and bodypart='" + comBodyPart.SelectedItem.ToString.Replace("'", "''") + "'"
         Else
-            sql = "select Approach,Device ,Qualifer as Qualifier,code,longdes,chtdes1 from codespcs where code like  '" + Replace(trvIndex.SelectedNode.Name.ToString(), "'", "''") + "%' and bodypart='" + comBodyPart.SelectedItem.ToString.Replace("'", "''") + "'"
+            sql = "select Approach,Device ,Qualifer as Qualifier,code,longdes,chtdes1 from codespcs where code like  '" + Replace(trvIndex.SelectedNode.Name, "'", "''") + "%' and bodypart='" + comBodyPart.SelectedItem.ToString.Replace("'", "''") + "'"
         End If
 
 
@@ -1665,12 +1665,12 @@ Public Class frm_PCS
 
         If trvIndex.SelectedNode.Level = 0 Then
             Clear_TextBox()
-        ElseIf trvIndex.SelectedNode.ImageKey.ToString = "N" Then
+        ElseIf trvIndex.SelectedNode.ImageKey = "N" Then
 
             ' An "N" node with no code but a jump text repeats the search on that text. The marker
             ' key set in BeforeExpand means there is nowhere to jump.
-            If trvIndex.SelectedNode.Name.ToString = "" And trvIndex.SelectedNode.SelectedImageKey.ToString <> "" Then
-                If trvIndex.SelectedNode.SelectedImageKey.ToString = "沒有關鍵字" Then
+            If trvIndex.SelectedNode.Name = "" And trvIndex.SelectedNode.SelectedImageKey <> "" Then
+                If trvIndex.SelectedNode.SelectedImageKey = "沒有關鍵字" Then
                     Return
                 End If
                 Clear_TextBox()
@@ -1678,14 +1678,14 @@ Public Class frm_PCS
                 ' In index-keyword mode, AutoFrom "2" switches to autocomplete mode, whose handler
                 ' rebuilds the letter roots.
                 If RadioButton2.Checked = True Then
-                    autoQuery(trvIndex.SelectedNode.SelectedImageKey.ToString, "2")
+                    autoQuery(trvIndex.SelectedNode.SelectedImageKey, "2")
                 Else
-                    autoQuery(trvIndex.SelectedNode.SelectedImageKey.ToString, "1")
+                    autoQuery(trvIndex.SelectedNode.SelectedImageKey, "1")
                 End If
 
             Else
                 Clear_TextBox()
-                sql = "select [section],bodysystem,operation from codespcs where code like  '" + Replace(trvIndex.SelectedNode.Name.ToString(), "'", "''") + "%'"
+                sql = "select [section],bodysystem,operation from codespcs where code like  '" + Replace(trvIndex.SelectedNode.Name, "'", "''") + "%'"
 
                 cn.Open()
                 cm.CommandText = sql
@@ -1699,7 +1699,7 @@ Public Class frm_PCS
                 End If
                 dr.Close()
                 comBodyPart.Items.Clear()
-                sql = "select distinct bodypart as [Body Parts] from codespcs where code like  '" + Replace(trvIndex.SelectedNode.Name.ToString(), "'", "''") + "%'"
+                sql = "select distinct bodypart as [Body Parts] from codespcs where code like  '" + Replace(trvIndex.SelectedNode.Name, "'", "''") + "%'"
                 cm.CommandText = sql
                 dr = cm.ExecuteReader()
                 Do While dr.Read()
@@ -1757,7 +1757,7 @@ Public Class frm_PCS
             sql = sql + "trim(code3 & code4 & code5 & code6 & code7)) "
             sql = sql + "as T1 ,"
             sql = sql + "IIF(trim(category2)<>'','Y','N') as T2 ,color as T3 "
-            sql = sql + "from indexpcs where index_name like '" + Replace(trvIndex.SelectedNode.Text.ToString(), "'", "''") + "%'"
+            sql = sql + "from indexpcs where index_name like '" + Replace(trvIndex.SelectedNode.Text, "'", "''") + "%'"
             DT = PCS.GetData(sql)
             FstDT = PCS.SelectDistinct(DT, "index_name")
 
