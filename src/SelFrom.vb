@@ -1,5 +1,4 @@
 Public Class SelFrom
-    Dim tagFont As New Font("arial", 12, FontStyle.Regular) '     在此加入tag的Font值
     ''' <summary>
     ''' Rab1 (門診) sets 1 and Rab2 (住院) sets 2. Load checks Rab1, so one is always set.
     ''' </summary>
